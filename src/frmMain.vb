@@ -30,9 +30,11 @@ Public Class frmMain
         End If
 
         If System.IO.File.Exists(strFile) = True Then
-            ' Answering No does not cancel; the export still goes ahead to the same path.
+            ' Answering No cancels the export and leaves the old file as it was.
             If MessageBox.Show("同一名のファイルがあります。削除後に実施しますか？", "削除確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 System.IO.File.Delete(strFile)
+            Else
+                Exit Sub
             End If
         End If
 
@@ -131,7 +133,7 @@ Public Class frmMain
             End If
 
             ' マニュアルファイルの有無の確認
-            mnuHelpManual.Enabled = System.IO.File.Exists(Get_AppPath() & "\manual.pdf")
+            mnuHelpManual.Enabled = System.IO.File.Exists(Get_AppPath2() & "\manual.pdf")
 
             ' On first run, with no address stored, the settings dialog opens before the
             ' connection is built from those settings.
@@ -242,8 +244,7 @@ Public Class frmMain
 
     Private Sub mnuHelpManual_Click(sender As Object, e As EventArgs) Handles mnuHelpManual.Click
 
-        ' The menu item is enabled at load only if manual.pdf exists under Get_AppPath, while it
-        ' is opened here from Get_AppPath2.
+        ' The menu item is enabled at load only if manual.pdf exists in the same Get_AppPath2 folder.
         System.Diagnostics.Process.Start(Get_AppPath2() & "\manual.pdf")
 
     End Sub
@@ -419,7 +420,7 @@ Public Class frmMain
                 ElseIf cmbKashira1.Text.Length > 0 AndAlso cmbKashira2.Text.Length = 0 Then
                     strKanaName = " kananame Like '" & Escape_Sql(cmbKashira1.Text) & "%'"
                 ElseIf cmbKashira1.Text.Length = 0 AndAlso cmbKashira2.Text.Length > 0 Then
-                    strKanaName = " kananame Like ' " & Escape_Sql(cmbKashira2.Text) & "%'"
+                    strKanaName = " kananame Like '% " & Escape_Sql(cmbKashira2.Text) & "%'"
                 End If
 
                 If intRow = 0 Then
