@@ -71,6 +71,8 @@ Public Class StartTests
 
     <Fact>
     Public Sub First_start_asks_for_the_settings_and_connects_with_them()
+        Dim strOffered() As String = Nothing
+
         Prepare()
         IO.File.Delete(AppFile(ORCA_SETTING_FILE))
         Ui.Run(Sub()
@@ -78,19 +80,13 @@ Public Class StartTests
                        Assert.Equal(3, frm.cmbNyukin.Items.Count)
                    End Using
                End Sub,
-               Sub(f)
-                   If TypeOf f Is frmORCASetting2 Then
-                       With DirectCast(f, frmORCASetting2)
-                           Assert.Equal({"", "5432", "orca"}, { .txtAddress.Text, .txtPort.Text, .txtDBName.Text})
-                           .txtAddress.Text = "localhost"
-                           .txtUser.Text = "orca"
-                           .txtPassword.Text = "orca"
-                           .cmdOK.PerformClick()
-                       End With
-                   Else
-                       Default_Answer(f)
-                   End If
-               End Sub)
+               Answer_Settings(Sub(dlg)
+                                   strOffered = {dlg.txtAddress.Text, dlg.txtPort.Text, dlg.txtDBName.Text}
+                                   dlg.txtAddress.Text = "localhost"
+                                   dlg.txtUser.Text = "orca"
+                                   dlg.txtPassword.Text = "orca"
+                               End Sub))
+        Assert.Equal({"", "5432", "orca"}, strOffered)
         Assert.Equal({"ORCA 患者検索 - 使用許諾", "初回起動", "ORCA設定"}, Ui.Captions)
         Assert.Equal({"localhost", "5432", "orca", "orca", "orca"}, IO.File.ReadAllLines(AppFile(ORCA_SETTING_FILE)))
 
@@ -115,16 +111,7 @@ Public Class StartTests
                        Assert.Equal(7, frm.dgvData.Rows.Count)
                    End Using
                End Sub,
-               Sub(f)
-                   If TypeOf f Is frmORCASetting2 Then
-                       With DirectCast(f, frmORCASetting2)
-                           .txtPort.Text = strPort
-                           .cmdOK.PerformClick()
-                       End With
-                   Else
-                       Default_Answer(f)
-                   End If
-               End Sub)
+               Answer_Settings(Sub(dlg) dlg.txtPort.Text = strPort))
         Assert.Equal({"ORCA 患者検索 - 使用許諾", "ORCA設定", "エラー", "ORCA設定"}, Ui.Captions)
         Assert.Equal("5432", IO.File.ReadAllLines(AppFile(ORCA_SETTING_FILE))(1))
     End Sub

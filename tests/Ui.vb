@@ -14,6 +14,18 @@ Friend Module Ui
         End If
     End Sub
 
+    ' Fills the ORCA settings dialog and presses OK; anything else is answered by default.
+    Public Function Answer_Settings(fill As Action(Of frmORCASetting2)) As Action(Of Form)
+        Return Sub(f)
+                   If TypeOf f Is frmORCASetting2 Then
+                       fill(DirectCast(f, frmORCASetting2))
+                       DirectCast(f, frmORCASetting2).cmdOK.PerformClick()
+                   Else
+                       Default_Answer(f)
+                   End If
+               End Sub
+    End Function
+
     ' Presses the button captioned strText (a message box's "No", a file dialog's "Cancel").
     Public Sub Press(f As Form, strText As String)
         f.Controls.OfType(Of Button).First(Function(b) b.Text = strText).PerformClick()
