@@ -175,7 +175,7 @@ Public Class frmMain
         Catch ex
             ' Connection failures are recognised only by this text in the exception message. Any
             ' other error is shown raw and leaves NpgsqlConnOpen unchanged.
-            If ex.Message.IndexOf("接続の確立に失敗") > 0 Then
+            If ex.Message.IndexOf("接続の確立に失敗") >= 0 Then
                 MessageBox.Show("ORCAに接続できません。", "ORCA接続エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 NpgsqlConnOpen = False
             Else
@@ -232,7 +232,7 @@ Public Class frmMain
             End If
 
         Catch ex
-            If ex.Message.IndexOf("接続の確立に失敗") > 0 Then
+            If ex.Message.IndexOf("接続の確立に失敗") >= 0 Then
                 MessageBox.Show("ORCAに接続できません。", "ORCA接続エラー", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 NpgsqlConnOpen = False
             Else
