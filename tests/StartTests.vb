@@ -1,4 +1,4 @@
-' The start, the licence dialog, the ORCA settings and the menus (issue: build and start).
+' The start, the licence dialog, the ORCA settings and the menus.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class StartTests
