@@ -281,8 +281,8 @@ Public Class frmMain
         Dim strBirth_Date As String
         Dim strS_Date As String
         Dim strE_Date As String
-        Dim strG_Date As String
-        Dim strN_Date As String
+        Dim strSelect As String
+        Dim strGroupBy As String
         Dim strJ_Date As String
         Dim strNamePre As String
         Dim strKiseiPre As String
@@ -311,7 +311,7 @@ Public Class frmMain
 
             ' The SELECT, the WHERE built below and the GROUP BY are joined in that order when the
             ' query runs. Every non-aggregated column in this SELECT must also appear in
-            ' strN_Date, or PostgreSQL rejects the query.
+            ' strGroupBy, or PostgreSQL rejects the query.
             strSql = "SELECT tbl_ptnum.ptnum, tbl_ptinf.ptid, tbl_ptinf.kananame, tbl_ptinf.name, " & _
                      "tbl_ptinf.sex, tbl_ptinf.birthday,tbl_ptinf.office_name,tbl_ptinf.office_tel,tbl_ptinf.kisei_name,tbl_ptinf.kisei_tel, " & _
                      "Max(case when nyugaikbn='1' then sryymd else Null end)  AS nlastday, " & _
@@ -319,10 +319,10 @@ Public Class frmMain
                      "FROM (tbl_ptinf INNER JOIN tbl_ptnum ON tbl_ptinf.ptid = tbl_ptnum.ptid) " & _
                      "LEFT JOIN tbl_jyurrk ON tbl_ptinf.ptid = tbl_jyurrk.ptid"
 
-            strG_Date = strSql
+            strSelect = strSql
             strPre = ""
 
-            strN_Date = " GROUP BY tbl_ptnum.ptnum, tbl_ptinf.ptid,  tbl_ptinf.kananame, tbl_ptinf.name, " & _
+            strGroupBy = " GROUP BY tbl_ptnum.ptnum, tbl_ptinf.ptid,  tbl_ptinf.kananame, tbl_ptinf.name, " & _
                         "tbl_ptinf.sex, tbl_ptinf.birthday,tbl_ptinf.office_name,tbl_ptinf.office_tel,tbl_ptinf.kisei_name,tbl_ptinf.kisei_tel, tbl_ptinf.nyukin_hoho"
 
             ' Where句の生成
@@ -616,7 +616,7 @@ Public Class frmMain
             End With
 
             '  ORCAのデータベースからデータを取得
-            intRC = Execute_QueryNpgSQL(strG_Date & strSql & strN_Date & strOrder, 1)
+            intRC = Execute_QueryNpgSQL(strSelect & strSql & strGroupBy & strOrder, 1)
 
             ' データがあるか確認する
             '-----------------------------------------------------------------------------------------
