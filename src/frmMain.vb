@@ -301,7 +301,7 @@ Public Class frmMain
         Dim strSex As String
         Dim strNyukinCD As String
 
-        Dim intRow As Integer
+        Dim intWhere As Integer
         Dim intCol As Integer
 
         Dim ex As Exception
@@ -326,8 +326,8 @@ Public Class frmMain
                         "tbl_ptinf.sex, tbl_ptinf.birthday,tbl_ptinf.office_name,tbl_ptinf.office_tel,tbl_ptinf.kisei_name,tbl_ptinf.kisei_tel, tbl_ptinf.nyukin_hoho"
 
             ' Where句の生成
-            intRow = 0
-            ' intRow records whether " WHERE" has been written yet. The first condition starts
+            intWhere = 0
+            ' intWhere records whether " WHERE" has been written yet. The first condition starts
             ' with WHERE and every later one is appended with AND, so conditions can be added or
             ' reordered freely as long as each keeps this pattern.
             strSql = ""
@@ -336,16 +336,16 @@ Public Class frmMain
             If txtCode.Text.Length > 0 Then
                 If cmbCode.Text = "完全一致" Then
                     strSql = " WHERE ptnum='" & Escape_Sql(txtCode.Text) & "'"
-                    intRow = 1
+                    intWhere = 1
                 ElseIf cmbCode.Text = "先頭一致" Then
                     strSql = " WHERE ptnum Like '" & Escape_Sql(txtCode.Text) & "%'"
-                    intRow = 1
+                    intWhere = 1
                 ElseIf cmbCode.Text = "最後一致" Then
                     strSql = " WHERE ptnum Like '%" & Escape_Sql(txtCode.Text) & "'"
-                    intRow = 1
+                    intWhere = 1
                 ElseIf cmbCode.Text = "部分一致" Then
                     strSql = " WHERE ptnum Like '%" & Escape_Sql(txtCode.Text) & "%'"
-                    intRow = 1
+                    intWhere = 1
                 End If
 
             End If
@@ -359,9 +359,9 @@ Public Class frmMain
                 ElseIf cmbSex.Text = "女" Then
                     strKanaName = " sex='2'"
                 End If
-                If intRow = 0 Then
+                If intWhere = 0 Then
                     strSql = " WHERE " & strKanaName
-                    intRow = 1
+                    intWhere = 1
                 Else
                     strSql = strSql & " AND " & strKanaName
                 End If
@@ -400,9 +400,9 @@ Public Class frmMain
                     End If
                 End If
 
-                If intRow = 0 Then
+                If intWhere = 0 Then
                     strSql = " WHERE " & strTagName
-                    intRow = 1
+                    intWhere = 1
                 Else
                     strSql = strSql & " AND " & strTagName
                 End If
@@ -423,9 +423,9 @@ Public Class frmMain
                     strKanaName = " kananame Like '% " & Escape_Sql(cmbKashira2.Text) & "%'"
                 End If
 
-                If intRow = 0 Then
+                If intWhere = 0 Then
                     strSql = " WHERE " & strKanaName
-                    intRow = 1
+                    intWhere = 1
                 Else
                     strSql = strSql & " AND " & strKanaName
                 End If
@@ -442,9 +442,9 @@ Public Class frmMain
                 ' filled, which cmdSearch_Click enforces.
                 strKanaName = " birthday between '" & strS_Date & "' And '" & strE_Date & "'"
 
-                If intRow = 0 Then
+                If intWhere = 0 Then
                     strSql = " WHERE " & strKanaName
-                    intRow = 1
+                    intWhere = 1
                 Else
                     strSql = strSql & " AND " & strKanaName
                 End If
@@ -463,9 +463,9 @@ Public Class frmMain
 
                 strKanaName = " to_char(to_date(birthday, 'YYYYMMDD'),'MM')='" & Escape_Sql(strS_Date) & "'"
 
-                If intRow = 0 Then
+                If intWhere = 0 Then
                     strSql = " WHERE " & strKanaName
-                    intRow = 1
+                    intWhere = 1
                 Else
                     strSql = strSql & " AND " & strKanaName
                 End If
@@ -484,9 +484,9 @@ Public Class frmMain
                     strKanaName = " office_name Like '%" & Escape_Sql(txtOfficeName.Text) & "%'"
                 End If
                 
-                If intRow = 0 Then
+                If intWhere = 0 Then
                     strSql = " WHERE " & strKanaName
-                    intRow = 1
+                    intWhere = 1
                 Else
                     strSql = strSql & " AND " & strKanaName
                 End If
@@ -499,9 +499,9 @@ Public Class frmMain
                 ' Both phone numbers are matched exactly; they have no match-mode combo.
                 strKanaName = " office_tel='" & Escape_Sql(txtOfficeTel.Text) & "'"
 
-                If intRow = 0 Then
+                If intWhere = 0 Then
                     strSql = " WHERE " & strKanaName
-                    intRow = 1
+                    intWhere = 1
                 Else
                     strSql = strSql & " AND " & strKanaName
                 End If
@@ -519,9 +519,9 @@ Public Class frmMain
                 ElseIf cmbKiseiName.Text = "部分一致" Then
                     strKanaName = " Kisei_name Like '%" & Escape_Sql(txtKiseiName.Text) & "%'"
                 End If
-                If intRow = 0 Then
+                If intWhere = 0 Then
                     strSql = " WHERE " & strKanaName
-                    intRow = 1
+                    intWhere = 1
                 Else
                     strSql = strSql & " AND " & strKanaName
                 End If
@@ -531,9 +531,9 @@ Public Class frmMain
             '  帰省先電話
             If txtKiseiTel.Text.Length > 0 Then
                 strKanaName = " Kisei_tel='" & Escape_Sql(txtKiseiTel.Text) & "'"
-                If intRow = 0 Then
+                If intWhere = 0 Then
                     strSql = " WHERE " & strKanaName
-                    intRow = 1
+                    intWhere = 1
                 Else
                     strSql = strSql & " AND " & strKanaName
                 End If
@@ -568,9 +568,9 @@ Public Class frmMain
                 End If
 
 
-                If intRow = 0 Then
+                If intWhere = 0 Then
                     strSql = " WHERE " & strKanaName
-                    intRow = 1
+                    intWhere = 1
                 Else
                     strSql = strSql & " AND " & strKanaName
                 End If
@@ -579,11 +579,11 @@ Public Class frmMain
 
             ' 入金方法条件
             If cmbNyukin.Text.Length > 0 Then
-                If intRow = 0 Then
+                If intWhere = 0 Then
                     ' Combo items are built as "code-name" in Set_Nyukin_Data. The first two
                     ' characters are taken as the payment code stored in nyukin_hoho.
                     strSql = " WHERE nyukin_hoho='" & Escape_Sql(cmbNyukin.Text.Substring(0, 2)) & "'"
-                    intRow = 1
+                    intWhere = 1
                 Else
                     strSql = strSql & " AND nyukin_hoho='" & Escape_Sql(cmbNyukin.Text.Substring(0, 2)) & "'"
                 End If
