@@ -267,26 +267,14 @@ Public Class frmMain
 
         Dim intKensu As Integer = 0         ' ORCAに登録されている件数
         Dim intCount As Integer = 0         ' シーケンシャルに採番
-        Dim intKana As Integer = 0
-        Dim intKashira As Integer = 0       ' カナ検索件数
-        Dim intName As Integer = 0
 
-        Dim strPName As String
         Dim strName As String
-        Dim strNameOrder As String      ' カナ順序用
-        Dim strKashira As String = ""
-        Dim strCKashira As String = ""
-        Dim intORwari As Integer = 0    ' OR文検索用
 
         Dim strBirth_Date As String
         Dim strS_Date As String
         Dim strE_Date As String
         Dim strSelect As String
         Dim strGroupBy As String
-        Dim strJ_Date As String
-        Dim strNamePre As String
-        Dim strKiseiPre As String
-        Dim strPre As String
         Dim strSql As String = ""
         Dim strOrder As String
         Dim strTagName As String
@@ -299,7 +287,6 @@ Public Class frmMain
         Dim strKisei_Name As String
         Dim strKisei_Tel As String
         Dim strSex As String
-        Dim strNyukinCD As String
 
         Dim intWhere As Integer
         Dim intCol As Integer
@@ -320,7 +307,6 @@ Public Class frmMain
                      "LEFT JOIN tbl_jyurrk ON tbl_ptinf.ptid = tbl_jyurrk.ptid"
 
             strSelect = strSql
-            strPre = ""
 
             strGroupBy = " GROUP BY tbl_ptnum.ptnum, tbl_ptinf.ptid,  tbl_ptinf.kananame, tbl_ptinf.name, " & _
                         "tbl_ptinf.sex, tbl_ptinf.birthday,tbl_ptinf.office_name,tbl_ptinf.office_tel,tbl_ptinf.kisei_name,tbl_ptinf.kisei_tel, tbl_ptinf.nyukin_hoho"
